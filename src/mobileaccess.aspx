@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="mobileaccess.aspx.vb" Inherits="admin_passwords_mobileaccess" ViewStateEncryptionMode="Always" ValidateRequest="true" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="mobileaccess.aspx.vb" Inherits="admin_passwords_mobileaccess" ViewStateEncryptionMode="Always" ValidateRequest="true" %>
 
 <!DOCTYPE html>
 
