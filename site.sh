@@ -23,6 +23,7 @@ http {
     root $ROOT/src;
     auth_basic "Security";
     auth_basic_user_file $ROOT/stubs/users;
+    location ~* ^/(App_Data|bin|obj)/ { return 404; }
     location / {
       fastcgi_pass 127.0.0.1:$FCGI_PORT;
       include /etc/nginx/fastcgi_params;
