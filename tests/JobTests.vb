@@ -21,6 +21,12 @@ Public Class JobTests
         Return ds.Tables(table).Rows(row).Item(column).ToString
     End Function
 
+    Private Shared Function StoredMobileAccess() As String()
+        Dim ds As New DataSet
+        ds.ReadXml(SiteDataFile)
+        Return ds.Tables("PasswordListsACL").Rows.Cast(Of DataRow).Select(Function(dr) dr.Item("MobileAccess").ToString).ToArray
+    End Function
+
     Private Shared Function OpenAsAdmin() As Browser
         Dim admin As New Browser("admin")
         admin.Open(Page)
@@ -118,12 +124,12 @@ Public Class JobTests
         admin.PostBack("SourcePasswordLists=1", "SourcePasswordLists=2", "__EVENTTARGET=SourcePasswordLists")
         admin.PostBack("Permissions=2", "Permissions=3", "EnableDisableRadioButton=True", "__EVENTTARGET=SaveButton")
         Assert.Contains("processComplete();", admin.Html)
-        Assert.Equal({"True", "True", "False", "True"}, Enumerable.Range(0, 4).Select(Function(row) SiteData("PasswordListsACL", row, "MobileAccess")))
+        Assert.Equal({"True", "True", "False", "True"}, StoredMobileAccess())
         admin.PostBack("Permissions=1", "Permissions=2", "EnableDisableRadioButton=False", "__EVENTTARGET=SaveButton")
-        Assert.Equal({"False", "True", "False", "False"}, Enumerable.Range(0, 4).Select(Function(row) SiteData("PasswordListsACL", row, "MobileAccess")))
+        Assert.Equal({"False", "True", "False", "False"}, StoredMobileAccess())
         admin.PostBack("Permissions=", "EnableDisableRadioButton=True", "__EVENTTARGET=SaveButton")
         Assert.Contains("processComplete();", admin.Html)
-        Assert.Equal({"False", "True", "False", "False"}, Enumerable.Range(0, 4).Select(Function(row) SiteData("PasswordListsACL", row, "MobileAccess")))
+        Assert.Equal({"False", "True", "False", "False"}, StoredMobileAccess())
     End Sub
 
     <Fact>
