@@ -121,7 +121,7 @@ Partial Class admin_passwords_mobileaccess
         Next
 
         script = "processComplete();"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "RunJavascript", script.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "RunJavascript", script, True)
 
     End Sub
 
@@ -169,20 +169,20 @@ Partial Class admin_passwords_mobileaccess
                 End Select
 
                 ' The value is the ACL entry's ID, which the save handler passes on.
-                Dim rli As New RadListBoxItem(ri.Text.ToString & " \ " & dr.Item("UserSecurityGroup").ToString & " (" & accessPermissions & ")", dr.Item("PasswordListACLID").ToString)
+                Dim rli As New RadListBoxItem(ri.Text & " \ " & dr.Item("UserSecurityGroup").ToString & " (" & accessPermissions & ")", dr.Item("PasswordListACLID").ToString)
                 rli.Attributes.Add("PasswordListACLID", dr.Item("PasswordListACLID"))
 
                 ' A non-empty UserID marks a user entry; otherwise the row is an Active Directory
                 ' or local security group.
                 If dr.Item("UserID").ToString <> "" Then
                     rli.ImageUrl = "~/images/useraccount_12x12.png"
-                    rli.ToolTip = "Tree Path = " & ri.Text.ToString & vbCr & "UserID = " & dr.Item("UserID").ToString & vbCr & "Permissions = " & accessPermissions
+                    rli.ToolTip = "Tree Path = " & ri.Text & vbCr & "UserID = " & dr.Item("UserID").ToString & vbCr & "Permissions = " & accessPermissions
                 ElseIf dr.Item("ADSecurityGroup").ToString = "True" Then
                     rli.ImageUrl = "~/images/securitygroups_12x12.png"
-                    rli.ToolTip = "Tree Path = " & ri.Text.ToString & vbCr & "Security Group = " & dr.Item("UserSecurityGroup").ToString & vbCr & "Permissions = " & accessPermissions
+                    rli.ToolTip = "Tree Path = " & ri.Text & vbCr & "Security Group = " & dr.Item("UserSecurityGroup").ToString & vbCr & "Permissions = " & accessPermissions
                 Else
                     rli.ImageUrl = "~/images/securitygroupslocal_12x12.png"
-                    rli.ToolTip = "Tree Path = " & ri.Text.ToString & vbCr & "Security Group = " & dr.Item("UserSecurityGroup").ToString & vbCr & "Permissions = " & accessPermissions
+                    rli.ToolTip = "Tree Path = " & ri.Text & vbCr & "Security Group = " & dr.Item("UserSecurityGroup").ToString & vbCr & "Permissions = " & accessPermissions
                 End If
 
                 Permissions.Items.Add(rli)
@@ -194,7 +194,7 @@ Partial Class admin_passwords_mobileaccess
         PermissionsCount.Text = "Count: " & Permissions.Items.Count.ToString
 
         script = "clearLoadingAnimation();"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "RunJavascript", script.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "RunJavascript", script, True)
 
 
     End Sub
